@@ -249,6 +249,10 @@ Public Class AdvancedList
 
     Protected Overrides Sub OnResize(ByVal e As EventArgs)
 
+        ' A control with no size yet (1 by 1 under Mono, and before ItemHeight is measured) waits
+        ' for its real bounds.
+        If ItemHeight < 1 Or ClientSize.Width <= SCROLL_WIDTH + 2 Or ClientSize.Height <= 2 Then Exit Sub
+
         Dim iViewCount As Integer = ClientSize.Height / ItemHeight
         Dim bIsVisible As Integer
 
@@ -284,6 +288,7 @@ Public Class AdvancedList
 
     Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
 
+        If OffScreen Is Nothing Then Exit Sub
         Dim i As Integer
         Dim iTop As Integer = 0
         Dim FontNormal As Font

@@ -73,7 +73,7 @@ Public Class GraphicalScrollBar
                 ' The frame comes from y=70 and the fill from y=93. At 100 the fill is 100 * 1.5 =
                 ' 150 px wide, inside the 153 px frame.
                 memoryGraph.DrawImage(img, New Rectangle(0, 0, 153, 23), 0, 70, 153, 23, GraphicsUnit.Pixel, imgAttr)
-                memoryGraph.DrawImage(img, New Rectangle(1, 1, (mValue * 1.5), 20), 1, 93, (mValue * 1.5), 20, GraphicsUnit.Pixel, imgAttr)
+                memoryGraph.DrawImage(img, New Rectangle(1, 1, CInt(mValue * 1.5), 20), 1, 93, CInt(mValue * 1.5), 20, GraphicsUnit.Pixel, imgAttr)
             Else
                 ' The frame comes from y=0 and the fill from y=37. At 100 the fill is 300 px,
                 ' inside the 304 px frame.

@@ -505,7 +505,7 @@ Public Class cXML
 
 
         'Load Scheme!
-        sScheme = Combine(GetDirectoryName(Assembly.GetExecutingAssembly.GetName.CodeBase), "DVDsScheme.xsd")
+        sScheme = Combine(GetDirectoryName(New Uri(Assembly.GetExecutingAssembly.GetName.CodeBase).LocalPath), "DVDsScheme.xsd")
         ' The schema file is looked for beside the running assembly. Without it the DataSet has no
         ' tables, so RetrieveTables finds nothing.
         If Not System.IO.File.Exists(sScheme) Then

@@ -232,6 +232,7 @@ Partial Class frmAddDVD
         '
         'tbrAddDVD
         '
+        Me.tbrAddDVD.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.tbrAddDVD.Buttons.Add(Me.tbrSave)
         Me.tbrAddDVD.ImageList = Me.imlToolbar
         '

@@ -252,6 +252,7 @@ Partial Class frmListing
         '
         'tbrMenu
         '
+        Me.tbrMenu.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.tbrMenu.Buttons.Add(Me.tbbSeperator1)
         Me.tbrMenu.Buttons.Add(Me.tbbSave)
         Me.tbrMenu.Buttons.Add(Me.tbbDelete)

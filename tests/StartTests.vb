@@ -1,0 +1,34 @@
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' The first start: a new catalogue written by cXML and read back through the Splash.
+''' </summary>
+Public Class StartTests
+
+    <Fact>
+    Public Sub NewCatalogueIsCreatedAndLoadedThroughTheSplash()
+        Dim sFile As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & ".DVX")
+        Try
+            oXML = New cXML
+            oXML.CreateXML(sFile)
+            Assert.True(oXML.Open)
+
+            Dim sText As String = File.ReadAllText(sFile)
+            Assert.Contains("<NextCategory>20</NextCategory>", sText)
+            Assert.Contains("<Description>Other</Description>", sText)
+
+            oXML = New cXML
+            oXML.LoadXML(sFile)
+            Dim oSplash As New Splash
+            oSplash.ShowDialog()
+
+            Assert.Equal(19, oCategories.Count)
+            Assert.Equal("Action/Adventure", oCategories.Category(1).Description)
+            Assert.Equal(0, oPeople.Count)
+            Assert.Equal(0, oDVDs.Count)
+        Finally
+            File.Delete(sFile)
+        End Try
+    End Sub
+
+End Class
