@@ -282,13 +282,15 @@ Public Class AdvancedList
                                   ClientSize.Height - 2)
         End If
         ' Maximum is Count - 1, so Value is the index of the top visible row. An empty list gives
-        ' -1.
-        mVScrollBar.Maximum = Items.Count - 1
+        ' 0, since a Maximum below 0 would drag Minimum and Value down to -1 with it.
+        mVScrollBar.Maximum = Math.Max(Items.Count - 1, 0)
     End Sub
 
     Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
 
-        If OffScreen Is Nothing Then Exit Sub
+        ' Nothing to draw before the first resize, nor while RefreshScrollBar is changing the
+        ' scroll bar: hiding it paints the list at once under Mono, with half-set values.
+        If OffScreen Is Nothing Or bRefreshingScrollBar Then Exit Sub
         Dim i As Integer
         Dim iTop As Integer = 0
         Dim FontNormal As Font
@@ -537,9 +539,9 @@ Public Class AdvancedList
             mVScrollBar.LargeChange = Items.Count
         End If
 
-        mVScrollBar.Maximum = Items.Count - 1
+        mVScrollBar.Maximum = Math.Max(Items.Count - 1, 0)
 
-        If bIsAtBottomAlready Then mVScrollBar.Value = mVScrollBar.Maximum
+        If bIsAtBottomAlready Then mVScrollBar.Value = mVScrollBar.Maximum - mVScrollBar.LargeChange + 1
 
         ' bFirstTimeSelected is only set by SelectedIndex and is cleared here on every refresh.
         bFirstTimeSelected = False
@@ -603,6 +605,13 @@ Public Class AdvancedList
 
     End Function
 
+
+    ''' <summary>
+    ''' Up and Down come to OnKeyDown rather than moving the focus to another control.
+    ''' </summary>
+    Protected Overrides Function IsInputKey(ByVal keyData As Keys) As Boolean
+        Return keyData = Keys.Up Or keyData = Keys.Down Or MyBase.IsInputKey(keyData)
+    End Function
 
     Protected Overrides Sub OnKeyDown(ByVal e As KeyEventArgs)
 

@@ -118,6 +118,7 @@ Public Class frmListing
             .Visible = False
             .Parent = tabDVD
             .Font = Me.Font
+            .ContextMenu = cmuList
         End With
 
         'Show the flash screen
@@ -493,7 +494,7 @@ Public Class frmListing
         Next
         If Not (bFound) Then
             If lstDVDs.Items.Count > 0 Then
-                lstDVDs.SelectedIndex = lstDVDs.Items.Count
+                lstDVDs.SelectedIndex = lstDVDs.Items.Count - 1
             End If
         End If
 

@@ -39,6 +39,8 @@ Public Class DateTimePicker
             If mCalendar Is Nothing Then
                 mCalendar = New MonthCalendar
                 mCalendar.MaxSelectionCount = 1
+                ' Mono's calendar draws no days at the default 8.25 points.
+                mCalendar.Font = New Font(Font.FontFamily, 8)
             End If
             If Date.TryParse(Text, dDate) Then mCalendar.SetDate(dDate)
             mCalendar.Parent = oForm
