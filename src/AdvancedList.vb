@@ -744,10 +744,11 @@ Public Class AdvancedList
     End Sub
 
     ''' <summary>
-    ''' Clears the filtered list; with no filter active, that is the master list.
+    ''' Clears the filtered list and the master list, which are one list with no filter active.
     ''' </summary>
     Public Sub ClearItems()
         Items.Clear()
+        mList.Clear()
     End Sub
     Public Sub ChangeFontSize(ByVal size As Integer)
 

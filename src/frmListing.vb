@@ -584,6 +584,8 @@ Public Class frmListing
 
         'Need to sort the items using a comparser object!
         With lstDVDs
+            ' Reapplies the filter to the new DVDs and drops the old selection.
+            .Filter = 9
             .Items.Sort()
             .Refresh()
         End With
