@@ -81,6 +81,14 @@ Public Class AdvancedList
             Return mFilterList
         End Get
     End Property
+    ''' <summary>
+    ''' Every DVD, whatever the filter shows in Items.
+    ''' </summary>
+    Public ReadOnly Property AllItems() As ArrayList
+        Get
+            Return mList
+        End Get
+    End Property
     Public ReadOnly Property OffScreen() As Bitmap
         Get
             Return mOffScreenBitmap

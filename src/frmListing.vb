@@ -941,7 +941,7 @@ Public Class frmListing
                 bChanged = False
                 ' Every DVD in the deleted category is moved to category 0 before the category is
                 ' removed, so no DVD keeps an ID that no longer exists.
-                For Each oDVD In lstDVDs.Items
+                For Each oDVD In lstDVDs.AllItems
                     If oDVD.Category = iCategory Then
                         oDVD.Category = 0
                         UpdateDVDDataset(oDVD)
@@ -995,7 +995,7 @@ Public Class frmListing
                 ' Every DVD that refers to the person as owner or borrower is set to 0 before the
                 ' person is removed, so no DVD keeps an ID that no longer exists. A DVD with the
                 ' person in both roles is written twice.
-                For Each oDVD In lstDVDs.Items
+                For Each oDVD In lstDVDs.AllItems
                     If oDVD.Owner = iPerson Then
                         oDVD.Owner = 0
                         UpdateDVDDataset(oDVD)
