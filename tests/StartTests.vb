@@ -7,10 +7,8 @@ Public Class StartTests
 
     <Fact>
     Public Sub NewCatalogueIsCreatedAndLoadedThroughTheSplash()
-        Dim sFile As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & ".DVX")
+        Dim sFile As String = NewCatalogue()
         Try
-            oXML = New cXML
-            oXML.CreateXML(sFile)
             Assert.True(oXML.Open)
 
             Dim sText As String = File.ReadAllText(sFile)
