@@ -167,9 +167,9 @@ Public Class AdvancedList
             Dim bIsVisible As Integer
 
             iPreviousIndex = mSelectedIndex
-            ' Values above Items.Count clear the selection. The event below fires even when the
+            ' Values from Items.Count up clear the selection. The event below fires even when the
             ' index is unchanged, and its EventArgs is Nothing.
-            If value > Items.Count Then value = -1
+            If value >= Items.Count Then value = -1
             If mSelectedIndex > -1 And mSelectedIndex < value Then
                 'Move down the list
                 'Is it visible
@@ -179,7 +179,7 @@ Public Class AdvancedList
                     mSelectedIndex = value
                 Else
                     'Need to scroll
-                    mSelectedIndex = value + 1
+                    mSelectedIndex = value
                 End If
             Else
                 mSelectedIndex = value
@@ -237,6 +237,7 @@ Public Class AdvancedList
         End If
     End Sub
     Protected Overrides Sub OnClick(ByVal e As EventArgs)
+        MyBase.OnClick(e)
         Focus()
         Refresh()
     End Sub
@@ -272,6 +273,7 @@ Public Class AdvancedList
         'Force it to the size we want
         mVScrollBar.Bounds = New Rectangle(ClientSize.Width - SCROLL_WIDTH, 0, _
                                           SCROLL_WIDTH, ClientSize.Height)
+        If mOffScreenBitmap IsNot Nothing Then mOffScreenBitmap.Dispose()
 
         ' A visible selection takes two item heights, so one fewer row fits on a page. Example:
         ' height 200 and ItemHeight 20 give iViewCount 10, so with the selection in view the page
@@ -622,6 +624,7 @@ Public Class AdvancedList
     End Function
 
     Protected Overrides Sub OnKeyDown(ByVal e As KeyEventArgs)
+        MyBase.OnKeyDown(e)
 
         Select Case e.KeyCode
 

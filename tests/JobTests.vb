@@ -118,6 +118,10 @@ Public Class JobTests
         Fire(lst, "OnKeyDown", New KeyEventArgs(Keys.Up))
         Fire(lst, "OnKeyDown", New KeyEventArgs(Keys.Up))
         Assert.Equal(0, lst.SelectedIndex)
+        ' Down from a selection scrolled out of view moves one row.
+        lst.VScrollBar.Value = 2
+        Fire(lst, "OnKeyDown", New KeyEventArgs(Keys.Down))
+        Assert.Equal(1, lst.SelectedIndex)
         ' The last row selected keeps the whole short list in view.
         lst.SelectedIndex = 2
         lst.Refresh()
