@@ -59,7 +59,9 @@ Public Class GraphicalScrollBar
         Dim progressGraph As Graphics = Graphics.FromImage(mProgress1)
         Dim textFont As Font
         'Background
-        memoryGraph.FillRectangle(New SolidBrush(BackColor), ClientRectangle)
+        Dim brushBack As New SolidBrush(BackColor)
+        memoryGraph.FillRectangle(brushBack, ClientRectangle)
+        brushBack.Dispose()
 
         'Value Text
         textFont = New Font(Font.Name, 10, FontStyle.Regular)
@@ -80,6 +82,7 @@ Public Class GraphicalScrollBar
                 memoryGraph.DrawImage(img, New Rectangle(0, 0, 304, 37), 0, 0, 304, 37, GraphicsUnit.Pixel, imgAttr)
                 memoryGraph.DrawImage(img, New Rectangle(1, 1, (mValue * 3), 33), 1, 37, (mValue * 3), 33, GraphicsUnit.Pixel, imgAttr)
             End If
+            imgAttr.Dispose()
         End If
 
         'Display the progress
@@ -87,6 +90,8 @@ Public Class GraphicalScrollBar
 
         'Clean GDI+
         memoryGraph.Dispose()
+        progressGraph.Dispose()
+        textFont.Dispose()
     End Sub 'OnPaint
 
     'OnPaintBackground
@@ -97,6 +102,7 @@ Public Class GraphicalScrollBar
     'OnResize
     Protected Overrides Sub OnResize(ByVal e As EventArgs)
         'Set the zone that is going to be used to draw the progress
+        If Not mOffScreenBitmap Is Nothing Then mOffScreenBitmap.Dispose() : mProgress1.Dispose() : mProgress2.Dispose()
         If Not CheckVGA() Then
             ' The sizes are fixed to the drawn strips rather than the control size, and they are
             ' rebuilt on every resize.

@@ -82,7 +82,8 @@ Public Class SearchBar
             rLandscapeButton(25) = New Rectangle(290, 0, 11, 19)
             rLandscapeButton(26) = New Rectangle(301, 0, 17, 19)
         Else
-            ' Double the non-VGA portrait sizes: 30 becomes 60 and 19 becomes 38, ending at 478.
+            ' Double the non-VGA sizes: 30 becomes 60 and 19 becomes 38, ending at 478 in portrait
+            ' and 638 in landscape.
             rButtons(0) = New Rectangle(0, 0, 60, 38)
             rButtons(1) = New Rectangle(60, 0, 52, 38)
             rButtons(2) = New Rectangle(112, 0, 50, 38)
@@ -93,33 +94,33 @@ Public Class SearchBar
             rButtons(7) = New Rectangle(362, 0, 58, 38)
             rButtons(8) = New Rectangle(420, 0, 58, 38)
 
-            rLandscapeButton(0) = New Rectangle(0, 0, 17, 19)
-            rLandscapeButton(1) = New Rectangle(17, 0, 11, 19)
-            rLandscapeButton(2) = New Rectangle(28, 0, 11, 19)
-            rLandscapeButton(3) = New Rectangle(39, 0, 10, 19)
-            rLandscapeButton(4) = New Rectangle(49, 0, 11, 19)
-            rLandscapeButton(5) = New Rectangle(60, 0, 11, 19)
-            rLandscapeButton(6) = New Rectangle(71, 0, 12, 19)
-            rLandscapeButton(7) = New Rectangle(83, 0, 11, 19)
-            rLandscapeButton(8) = New Rectangle(94, 0, 11, 19)
-            rLandscapeButton(9) = New Rectangle(105, 0, 12, 19)
-            rLandscapeButton(10) = New Rectangle(117, 0, 11, 19)
-            rLandscapeButton(11) = New Rectangle(128, 0, 11, 19)
-            rLandscapeButton(12) = New Rectangle(139, 0, 12, 19)
-            rLandscapeButton(13) = New Rectangle(151, 0, 14, 19)
-            rLandscapeButton(14) = New Rectangle(165, 0, 11, 19)
-            rLandscapeButton(15) = New Rectangle(176, 0, 11, 19)
-            rLandscapeButton(16) = New Rectangle(187, 0, 11, 19)
-            rLandscapeButton(17) = New Rectangle(198, 0, 11, 19)
-            rLandscapeButton(18) = New Rectangle(209, 0, 12, 19)
-            rLandscapeButton(19) = New Rectangle(221, 0, 12, 19)
-            rLandscapeButton(20) = New Rectangle(233, 0, 11, 19)
-            rLandscapeButton(21) = New Rectangle(244, 0, 11, 19)
-            rLandscapeButton(22) = New Rectangle(255, 0, 11, 19)
-            rLandscapeButton(23) = New Rectangle(266, 0, 13, 19)
-            rLandscapeButton(24) = New Rectangle(279, 0, 11, 19)
-            rLandscapeButton(25) = New Rectangle(290, 0, 11, 19)
-            rLandscapeButton(26) = New Rectangle(301, 0, 17, 19)
+            rLandscapeButton(0) = New Rectangle(0, 0, 34, 38)
+            rLandscapeButton(1) = New Rectangle(34, 0, 22, 38)
+            rLandscapeButton(2) = New Rectangle(56, 0, 22, 38)
+            rLandscapeButton(3) = New Rectangle(78, 0, 20, 38)
+            rLandscapeButton(4) = New Rectangle(98, 0, 22, 38)
+            rLandscapeButton(5) = New Rectangle(120, 0, 22, 38)
+            rLandscapeButton(6) = New Rectangle(142, 0, 24, 38)
+            rLandscapeButton(7) = New Rectangle(166, 0, 22, 38)
+            rLandscapeButton(8) = New Rectangle(188, 0, 22, 38)
+            rLandscapeButton(9) = New Rectangle(210, 0, 24, 38)
+            rLandscapeButton(10) = New Rectangle(234, 0, 22, 38)
+            rLandscapeButton(11) = New Rectangle(256, 0, 22, 38)
+            rLandscapeButton(12) = New Rectangle(278, 0, 24, 38)
+            rLandscapeButton(13) = New Rectangle(302, 0, 28, 38)
+            rLandscapeButton(14) = New Rectangle(330, 0, 22, 38)
+            rLandscapeButton(15) = New Rectangle(352, 0, 22, 38)
+            rLandscapeButton(16) = New Rectangle(374, 0, 22, 38)
+            rLandscapeButton(17) = New Rectangle(396, 0, 22, 38)
+            rLandscapeButton(18) = New Rectangle(418, 0, 24, 38)
+            rLandscapeButton(19) = New Rectangle(442, 0, 24, 38)
+            rLandscapeButton(20) = New Rectangle(466, 0, 22, 38)
+            rLandscapeButton(21) = New Rectangle(488, 0, 22, 38)
+            rLandscapeButton(22) = New Rectangle(510, 0, 22, 38)
+            rLandscapeButton(23) = New Rectangle(532, 0, 26, 38)
+            rLandscapeButton(24) = New Rectangle(558, 0, 22, 38)
+            rLandscapeButton(25) = New Rectangle(580, 0, 22, 38)
+            rLandscapeButton(26) = New Rectangle(602, 0, 36, 38)
         End If
     End Sub
 
@@ -132,7 +133,9 @@ Public Class SearchBar
 
         'Double Buffering
         'Background Color
-        g.FillRectangle(New System.Drawing.SolidBrush(BackColor), ClientRectangle)
+        Dim brushBack As New System.Drawing.SolidBrush(BackColor)
+        g.FillRectangle(brushBack, ClientRectangle)
+        brushBack.Dispose()
 
         If Not img Is Nothing Then
             iaTansparent = New ImageAttributes
@@ -180,6 +183,7 @@ Public Class SearchBar
                     End If
                 End If
             End If
+            iaTansparent.Dispose()
         End If
 
         ' The finished image is copied in one draw, so the partly drawn bar is never shown.
@@ -202,6 +206,7 @@ Public Class SearchBar
     ''' and a new one is made on each resize.
     ''' </summary>
     Protected Overrides Sub OnResize(ByVal e As EventArgs)
+        If Not mOffScreenBitmap Is Nothing Then mOffScreenBitmap.Dispose()
         If CheckVGA() = False Then
             If mPortrait Then
                 mOffScreenBitmap = New Bitmap(238, 19)
