@@ -165,9 +165,10 @@ Public Class frmListing
         RefreshDVDs()
         CheckEnabledStatus()
 
-        ' Selecting index 0 raises cboFilter_SelectedIndexChanged, which passes 0 to
-        ' lstDVDs.Filter.
-        cboFilter.SelectedIndex = 0 'Default to No Filter
+        ' Selecting an index raises cboFilter_SelectedIndexChanged, which passes 0 to 3 to
+        ' lstDVDs.Filter. A remembered filter (a mode from 0 to 6) selects its own entry, so the
+        ' filter that OpenDatabase applied stays.
+        cboFilter.SelectedIndex = If(sRememberLastFilter = "No", 0, CInt(sRememberLastFilter)) 'Default to No Filter
 
         Me.Refresh() 'Need to refresh the form to stop the flashes of the listbox when initially scrolling
 
@@ -1604,7 +1605,7 @@ Public Class frmListing
     End Sub
 
     Private Sub mnuSettingsLastFilterYes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSettingsLastFilterYes.Click
-        ' Saves the current lstDVDs.Filter as the remembered value, e.g. "303" for category 3.
+        ' Saves the current lstDVDs.Filter as the remembered value, e.g. "6" for a category filter.
         SettingsLastFilter(lstDVDs.Filter.ToString)
     End Sub
 

@@ -26,6 +26,7 @@ Module Helpers
     Function StartListing(ByVal sFile As String) As frmListing
         Registry.CreateValueString("DVD Listing 2", "Database", sFile)
         Registry.CreateValueString("DVD Listing 2", "OpenOnStartup", "Yes")
+        Registry.CreateValueString("DVD Listing 2", "RememberLastFilter", "No")
         Return Start()
     End Function
 

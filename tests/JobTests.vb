@@ -160,6 +160,13 @@ Public Class JobTests
         Assert.Equal({"Dune"}, Names(lst))
         mForm.cboFilter.SelectedIndex = 0
         Assert.Equal(10, lst.Items.Count)
+
+        ' A remembered filter is applied again at the next start.
+        Registry.CreateValueString("DVD Listing 2", "RememberLastFilter", "1")
+        mForm.Dispose()
+        mForm = Start()
+        Assert.Equal(1, mForm.cboFilter.SelectedIndex)
+        Assert.Equal({"Alien", "Brazil"}, Names(List(mForm)))
     End Sub
 
     <Fact>
