@@ -36,7 +36,7 @@ Public Class cXML
 
     ''' <summary>
     ''' Loads the given file, or the current Filename when none is passed. If the file is missing it
-    ''' shows a message and returns with Open left False.
+    ''' shows a message, and if it cannot be read it does not; either way Open is left False.
     ''' </summary>
     Public Overloads Sub LoadXML(Optional ByVal sFilename As String = "")
 
@@ -68,7 +68,10 @@ Public Class cXML
             XR.Close()
             FS.Close()
         Catch ex As Exception
-
+            ' An unreadable file leaves Open False, so the DVD commands stay off. No message is shown
+            ' here: the list may still hold the old DVDs while the categories are already cleared.
+            If Not FS Is Nothing Then FS.Close()
+            Exit Sub
         End Try
         'Populate tables
         Call RetrieveTables()
@@ -79,8 +82,7 @@ Public Class cXML
 
     ''' <summary>
     ''' Starts a new catalogue file with the nineteen default categories. When the file already
-    ''' exists nothing is read from it here; only the tables of the DataSet already in memory are
-    ''' picked up.
+    ''' exists it is loaded instead.
     ''' </summary>
     Public Overloads Sub CreateXML(Optional ByVal sFilename As String = "")
 
@@ -90,7 +92,7 @@ Public Class cXML
         'Test to see if file exists
         If System.IO.File.Exists(mFilename) Then
             'File exists...just load it up!
-            Call RetrieveTables()
+            Call LoadXML()
         Else
             'File doesnt exist...need to create a new one
             Call InitialiseXML()

@@ -438,6 +438,11 @@ Public Class frmListing
         modCommon.sSearchLetter = ""
 
         If oDVDDB.Create Then
+            ' A catalogue that already exists is loaded, so the Splash fills the lists from the file,
+            ' once the old DVDs are gone: their categories may be gone already.
+            lstDVDs.ClearItems()
+            Dim oSplash As New Splash
+            oSplash.ShowDialog()
             RefreshPeople()
             RefreshCategories()
             RefreshDVDs()
@@ -714,6 +719,8 @@ Public Class frmListing
         modCommon.sSearchLetter = ""
 
         If oDVDDB.OpenNew Then
+            ' The old DVDs go before the Splash shows, since their categories are gone already.
+            lstDVDs.ClearItems()
 
             'Show the flash screen
             Dim oSplash As New Splash

@@ -59,12 +59,24 @@ Module Helpers
     Sub OnDialog(Of T As Form)(ByVal act As Action(Of T))
         Dim h As EventHandler = Nothing
         h = Sub(s, e)
-                Dim d As T = Application.OpenForms.OfType(Of T)().FirstOrDefault()
+                Dim d As T = Application.OpenForms.OfType(Of T)().LastOrDefault(Function(f) Not TypeOf f Is frmListing)
                 If d Is Nothing OrElse Not d.Visible Then Return
                 RemoveHandler Application.Idle, h
                 act(d)
             End Sub
         AddHandler Application.Idle, h
+    End Sub
+
+    ''' <summary>
+    ''' Types the path into the next file dialog and presses its button; a Save also answers OK when
+    ''' asked to overwrite.
+    ''' </summary>
+    Sub OnFileDialog(ByVal sFile As String, ByVal sButton As String)
+        OnDialog(Of Form)(Sub(d)
+                              If sButton = "Save" Then OnDialog(Of Form)(Sub(m) m.DialogResult = DialogResult.OK)
+                              d.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = sFile
+                              d.Controls.OfType(Of Button)().First(Function(b) b.Text = sButton).PerformClick()
+                          End Sub)
     End Sub
 
     ''' <summary>

@@ -242,8 +242,12 @@ Public Class JobTests
 
     <Fact>
     Public Sub FileMenuShowsTheDemoAboutAndOpensAnotherCatalogue()
+        oXML.AddDVD("Heat")
+        Dim sOther As String = mFile & ".DVX"
+        File.Copy(mFile, sOther)
+        oXML.DeleteDVD(1)
         oXML.AddPerson("Me", "Owner", True)
-        oXML.AddDVD("Alien", 1)
+        oXML.AddDVD("Alien", 1, 0, 3)
         mForm = StartListing(mFile)
         Dim sType As String = Nothing
         OnDialog(Of frmAbout)(Sub(d)
@@ -253,21 +257,24 @@ Public Class JobTests
         mForm.mnuFileAbout.PerformClick()
         Assert.Equal("Demo Version", sType)
 
-        ' Open Database once a file is chosen, with a DVD selected and a filter on.
+        ' Open Database with a DVD of a category selected and a filter on.
         Dim lst As AdvancedList = List(mForm)
         mForm.cboFilter.SelectedIndex = 1
         lst.SelectedIndex = 0
-        Dim sOther As String = NewCatalogue()
-        oXML.AddDVD("Heat")
-        oDVDDB.Open(sOther)
-        Call New Splash().ShowDialog()
-        Fire(mForm, "RefreshDVDs")
+        OnFileDialog(sOther, "Open")
+        mForm.mnuFileOpenDatabase.PerformClick()
         File.Delete(sOther)
 
         Assert.Equal(-1, lst.SelectedIndex)
         Assert.False(mForm.tbbEditDVD.Enabled)
         mForm.cboFilter.SelectedIndex = 0
         Assert.Equal({"Heat"}, Names(lst))
+
+        ' Create Database over an existing catalogue opens it.
+        OnFileDialog(mFile, "Save")
+        mForm.mnuFileCreateDatabase.PerformClick()
+        Assert.True(oXML.Open)
+        Assert.Equal({"Alien"}, Names(lst))
     End Sub
 
     <Fact>

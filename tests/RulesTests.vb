@@ -17,8 +17,13 @@ Public Class RulesTests
         oXML.AddDVD("Casablanca")
         oXML.DeleteDVD(1)
         oXML.LoadXML(mFile)
+        oXML.AddPerson("Neo", "Anderson")
+        oXML.AddPerson("Pal", "Friend")
+        oXML.DeletePerson(1)
+        oXML.LoadXML(mFile)
         ' A deleted ID is not handed out again after a reload.
         Assert.Equal(4, oXML.NextDVDID)
+        Assert.Equal(3, oXML.NextPersonID)
         Assert.Equal(20, oXML.NextCategoryID)
 
         Dim sBefore As String = File.ReadAllText(mFile)

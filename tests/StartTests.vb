@@ -24,6 +24,17 @@ Public Class StartTests
             Assert.Equal("Action/Adventure", oCategories.Category(1).Description)
             Assert.Equal(0, oPeople.Count)
             Assert.Equal(0, oDVDs.Count)
+
+            ' Creating over an existing catalogue loads it.
+            oXML = New cXML
+            oXML.CreateXML(sFile)
+            Assert.True(oXML.Open)
+            Assert.Equal(20, oXML.NextCategoryID)
+
+            ' A file that cannot be read is not opened.
+            File.WriteAllText(sFile, "<DVDs><DVD><ID>1")
+            oXML.LoadXML(sFile)
+            Assert.False(oXML.Open)
         Finally
             File.Delete(sFile)
         End Try
