@@ -35,7 +35,7 @@ Partial Class frmListing
     Friend WithEvents tbbDeleteDVD As System.Windows.Forms.ToolBarButton
     Friend WithEvents cmuListDelete As System.Windows.Forms.MenuItem
     Friend WithEvents cmuListEdit As System.Windows.Forms.MenuItem
-    Friend WithEvents txtCateogryDescription As System.Windows.Forms.TextBox
+    Friend WithEvents txtCategoryDescription As System.Windows.Forms.TextBox
     Friend WithEvents cmuListAdd As System.Windows.Forms.MenuItem
     Friend WithEvents mnuSettings As System.Windows.Forms.MenuItem
     Friend WithEvents cmuList As System.Windows.Forms.ContextMenu
@@ -157,7 +157,7 @@ Partial Class frmListing
         Me.txtForenames = New System.Windows.Forms.TextBox
         Me.cmdSave = New System.Windows.Forms.Button
         Me.tabCategories = New System.Windows.Forms.TabPage
-        Me.txtCateogryDescription = New System.Windows.Forms.TextBox
+        Me.txtCategoryDescription = New System.Windows.Forms.TextBox
         Me.lblCategoryDescription = New System.Windows.Forms.Label
         Me.cmdDeleteCategory = New System.Windows.Forms.Button
         Me.cmdSaveCategory = New System.Windows.Forms.Button
@@ -433,7 +433,7 @@ Partial Class frmListing
         '
         'tabCategories
         '
-        Me.tabCategories.Controls.Add(Me.txtCateogryDescription)
+        Me.tabCategories.Controls.Add(Me.txtCategoryDescription)
         Me.tabCategories.Controls.Add(Me.lblCategoryDescription)
         Me.tabCategories.Controls.Add(Me.cmdDeleteCategory)
         Me.tabCategories.Controls.Add(Me.cmdSaveCategory)
@@ -443,11 +443,11 @@ Partial Class frmListing
         Me.tabCategories.Size = New System.Drawing.Size(232, 242)
         Me.tabCategories.Text = "Categories"
         '
-        'txtCateogryDescription
+        'txtCategoryDescription
         '
-        Me.txtCateogryDescription.Location = New System.Drawing.Point(80, 48)
-        Me.txtCateogryDescription.Size = New System.Drawing.Size(144, 20)
-        Me.txtCateogryDescription.Text = ""
+        Me.txtCategoryDescription.Location = New System.Drawing.Point(80, 48)
+        Me.txtCategoryDescription.Size = New System.Drawing.Size(144, 20)
+        Me.txtCategoryDescription.Text = ""
         '
         'lblCategoryDescription
         '

@@ -868,12 +868,12 @@ Public Class frmListing
         ' Delete.
         If cboCategory.SelectedIndex = 0 Then
             bCategorySelected = False
-            txtCateogryDescription.Text = ""
+            txtCategoryDescription.Text = ""
         Else
             bCategorySelected = True
 
             oCategory = cboCategory.SelectedItem
-            txtCateogryDescription.Text = oCategory.Description
+            txtCategoryDescription.Text = oCategory.Description
         End If
 
         cmdDeleteCategory.Enabled = bCategorySelected
@@ -881,10 +881,10 @@ Public Class frmListing
 
     End Sub
 
-    Private Sub txtCateogryDescription_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtCateogryDescription.TextChanged
+    Private Sub txtCategoryDescription_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtCategoryDescription.TextChanged
         ' Save needs a non-empty description.
-        cmdSaveCategory.Enabled = (Not ((txtCateogryDescription.Text = "")))
-        tbbSave.Enabled = (Not ((txtCateogryDescription.Text = "")))
+        cmdSaveCategory.Enabled = (Not ((txtCategoryDescription.Text = "")))
+        tbbSave.Enabled = (Not ((txtCategoryDescription.Text = "")))
     End Sub
 
     Private Sub cmdSaveCategory_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSaveCategory.Click
@@ -897,7 +897,7 @@ Public Class frmListing
         'Need to check if the category currently exists!
         For iCounter = 1 To cboCategory.Items.Count - 1
             oCategory = cboCategory.Items(iCounter)
-            If oCategory.Description = Trim(txtCateogryDescription.Text) Then bAlreadyExists = True
+            If oCategory.Description = Trim(txtCategoryDescription.Text) Then bAlreadyExists = True
         Next
 
         If Not (bCategorySelected) Then
@@ -906,13 +906,13 @@ Public Class frmListing
                 MsgBox("Sorry, that Category already exists in the list.", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "Already Exists")
             Else
                 'write new record to file and Dataset
-                oXML.AddCategory(txtCateogryDescription.Text, True)
+                oXML.AddCategory(txtCategoryDescription.Text, True)
                 ' The new ID is read back as NextCategoryID - 1. This relies on AddCategory having
                 ' just advanced the counter by one, so it must stay after that call.
-                oCategory = New Category(oXML.NextCategoryID - 1, txtCateogryDescription.Text)
+                oCategory = New Category(oXML.NextCategoryID - 1, txtCategoryDescription.Text)
                 oCategories.Add(oCategory)
                 RefreshCategories()
-                txtCateogryDescription.Text = ""
+                txtCategoryDescription.Text = ""
                 cboCategory.SelectedIndex = 0
                 bCategorySelected = False
 
@@ -921,10 +921,10 @@ Public Class frmListing
             'Edit Category
             oCategory = cboCategory.SelectedItem
 
-            oXML.EditCategory(oCategory.ID, txtCateogryDescription.Text, True)
+            oXML.EditCategory(oCategory.ID, txtCategoryDescription.Text, True)
             ' File and in-memory category are both updated so that RefreshCategories shows the new
             ' description.
-            oCategories.Category(oCategory.ID).Description = txtCateogryDescription.Text
+            oCategories.Category(oCategory.ID).Description = txtCategoryDescription.Text
             RefreshCategories()
             cboCategory.SelectedIndex = 0
         End If
@@ -1066,13 +1066,13 @@ Public Class frmListing
 
     End Sub
 
-    Private Sub txtCateogryDescription_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtCateogryDescription.GotFocus
+    Private Sub txtCategoryDescription_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtCategoryDescription.GotFocus
         mClipboardFocus = "txtCategoryDescription"
         InputPanel1.Enabled = True
     End Sub
 
 
-    Private Sub txtCateogryDescription_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtCateogryDescription.LostFocus
+    Private Sub txtCategoryDescription_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtCategoryDescription.LostFocus
         If InputPanel1 IsNot Nothing Then
             InputPanel1.Enabled = False
         End If
@@ -1191,7 +1191,7 @@ Public Class frmListing
                         txtSurname.Text = ""
                     Else
                         cboCategory.SelectedIndex = 0
-                        txtCateogryDescription.Text = ""
+                        txtCategoryDescription.Text = ""
                     End If
                     tbbSave.Enabled = False
                     tbbDelete.Enabled = False
@@ -1463,7 +1463,7 @@ Public Class frmListing
         If Not (lblCategory Is Nothing) Then lblCategory.Bounds = New Rectangle(8, 8, 56, 16)
         If Not (cboCategory Is Nothing) Then cboCategory.Bounds = New Rectangle(80, 8, 144, 21)
         If Not (lblCategoryDescription Is Nothing) Then lblCategoryDescription.Bounds = New Rectangle(8, 48, 64, 16)
-        If Not (txtCateogryDescription Is Nothing) Then txtCateogryDescription.Bounds = New Rectangle(80, 48, 144, 20)
+        If Not (txtCategoryDescription Is Nothing) Then txtCategoryDescription.Bounds = New Rectangle(80, 48, 144, 20)
     End Sub
 
     Private Sub SetLandscapeScreen()
@@ -1491,7 +1491,7 @@ Public Class frmListing
         If Not (lblCategory Is Nothing) Then lblCategory.Bounds = New Rectangle(8, 8, 56, 16)
         If Not (cboCategory Is Nothing) Then cboCategory.Bounds = New Rectangle(80, 8, 224, 21)
         If Not (lblCategoryDescription Is Nothing) Then lblCategoryDescription.Bounds = New Rectangle(8, 48, 64, 16)
-        If Not (txtCateogryDescription Is Nothing) Then txtCateogryDescription.Bounds = New Rectangle(80, 48, 224, 20)
+        If Not (txtCategoryDescription Is Nothing) Then txtCategoryDescription.Bounds = New Rectangle(80, 48, 224, 20)
 
     End Sub
 
@@ -1520,7 +1520,7 @@ Public Class frmListing
         If Not (lblCategory Is Nothing) Then lblCategory.Bounds = New Rectangle(8, 8, 56, 16)
         If Not (cboCategory Is Nothing) Then cboCategory.Bounds = New Rectangle(80, 8, 144, 21)
         If Not (lblCategoryDescription Is Nothing) Then lblCategoryDescription.Bounds = New Rectangle(8, 48, 64, 16)
-        If Not (txtCateogryDescription Is Nothing) Then txtCateogryDescription.Bounds = New Rectangle(80, 48, 144, 20)
+        If Not (txtCategoryDescription Is Nothing) Then txtCategoryDescription.Bounds = New Rectangle(80, 48, 144, 20)
 
     End Sub
 
@@ -1550,7 +1550,7 @@ Public Class frmListing
         If Not (lblCategory Is Nothing) Then lblCategory.Bounds = New Rectangle(16, 16, 112, 32)
         If Not (cboCategory Is Nothing) Then cboCategory.Bounds = New Rectangle(160, 16, 288, 42)
         If Not (lblCategoryDescription Is Nothing) Then lblCategoryDescription.Bounds = New Rectangle(16, 96, 128, 32)
-        If Not (txtCateogryDescription Is Nothing) Then txtCateogryDescription.Bounds = New Rectangle(160, 96, 288, 40)
+        If Not (txtCategoryDescription Is Nothing) Then txtCategoryDescription.Bounds = New Rectangle(160, 96, 288, 40)
 
     End Sub
 
@@ -1579,7 +1579,7 @@ Public Class frmListing
         If Not (lblCategory Is Nothing) Then lblCategory.Bounds = New Rectangle(16, 16, 112, 32)
         If Not (cboCategory Is Nothing) Then cboCategory.Bounds = New Rectangle(160, 16, 448, 42)
         If Not (lblCategoryDescription Is Nothing) Then lblCategoryDescription.Bounds = New Rectangle(16, 96, 128, 32)
-        If Not (txtCateogryDescription Is Nothing) Then txtCateogryDescription.Bounds = New Rectangle(160, 96, 448, 40)
+        If Not (txtCategoryDescription Is Nothing) Then txtCategoryDescription.Bounds = New Rectangle(160, 96, 448, 40)
 
     End Sub
 
@@ -1608,7 +1608,7 @@ Public Class frmListing
         If Not (lblCategory Is Nothing) Then lblCategory.Bounds = New Rectangle(16, 16, 112, 32)
         If Not (cboCategory Is Nothing) Then cboCategory.Bounds = New Rectangle(160, 16, 288, 42)
         If Not (lblCategoryDescription Is Nothing) Then lblCategoryDescription.Bounds = New Rectangle(16, 96, 128, 32)
-        If Not (txtCateogryDescription Is Nothing) Then txtCateogryDescription.Bounds = New Rectangle(160, 96, 288, 40)
+        If Not (txtCategoryDescription Is Nothing) Then txtCategoryDescription.Bounds = New Rectangle(160, 96, 288, 40)
     End Sub
 
     Private Sub mnuSettingsLastFilterYes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSettingsLastFilterYes.Click

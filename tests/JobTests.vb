@@ -227,12 +227,12 @@ Public Class JobTests
     Public Sub CategoriesTabAddsAndEdits()
         mForm = StartListing(mFile)
         mForm.TabControl1.SelectedIndex = 2
-        mForm.txtCateogryDescription.Text = "DVD Rip"
+        mForm.txtCategoryDescription.Text = "DVD Rip"
         ClickButton(mForm.tbrMenu, mForm.tbbSave)
         Assert.Equal("DVD Rip", oCategories.Category(20).Description)
 
         mForm.cboCategory.SelectedItem = oCategories.Category(20)
-        mForm.txtCateogryDescription.Text = "Rips"
+        mForm.txtCategoryDescription.Text = "Rips"
         ClickButton(mForm.tbrMenu, mForm.tbbSave)
 
         Assert.Equal("Rips", oCategories.Category(20).Description)
