@@ -128,8 +128,8 @@ Public Class SearchBar
         ' Draws into the bitmap made in OnResize, so that bitmap must exist before the first
         ' paint.
         Dim g As Graphics = Graphics.FromImage(OffScreen)
-        Dim rSrc As Rectangle
-        Dim iaTansparent As ImageAttributes
+        Dim rDest As Rectangle
+        Dim iaTransparent As ImageAttributes
 
         'Double Buffering
         'Background Color
@@ -138,52 +138,51 @@ Public Class SearchBar
         brushBack.Dispose()
 
         If Not img Is Nothing Then
-            iaTansparent = New ImageAttributes
+            iaTransparent = New ImageAttributes
             ' Magenta pixels in the skin are not drawn, so the back colour filled above shows
             ' through them.
-            iaTansparent.SetColorKey(Color.FromArgb(255, 0, 255), _
+            iaTransparent.SetColorKey(Color.FromArgb(255, 0, 255), _
                                            Color.FromArgb(255, 0, 255))
 
             If CheckVGA() = False Then
                 If mPortrait Then
-                    ' rSrc is the destination on the off-screen bitmap; the source is the normal
-                    ' strip at y 190.
-                    rSrc = New Rectangle(0, 0, 238, 19)
-                    g.DrawImage(img, rSrc, 0, 190, 238, 19, GraphicsUnit.Pixel, iaTansparent)
+                    ' The source is the normal strip at y 190.
+                    rDest = New Rectangle(0, 0, 238, 19)
+                    g.DrawImage(img, rDest, 0, 190, 238, 19, GraphicsUnit.Pixel, iaTransparent)
 
                     If iButtonClicked <> -1 Then
                         ' The highlight copies the same X and width from the pressed strip one row
                         ' below, over the normal button.
-                        g.DrawImage(img, rButtons(iButtonClicked), rButtons(iButtonClicked).X, 209, rButtons(iButtonClicked).Width, 19, GraphicsUnit.Pixel, iaTansparent)
+                        g.DrawImage(img, rButtons(iButtonClicked), rButtons(iButtonClicked).X, 209, rButtons(iButtonClicked).Width, 19, GraphicsUnit.Pixel, iaTransparent)
                     End If
                 Else
-                    rSrc = New Rectangle(0, 0, 318, 19)
-                    g.DrawImage(img, rSrc, 0, 152, 318, 19, GraphicsUnit.Pixel, iaTansparent)
+                    rDest = New Rectangle(0, 0, 318, 19)
+                    g.DrawImage(img, rDest, 0, 152, 318, 19, GraphicsUnit.Pixel, iaTransparent)
 
                     If iButtonClicked <> -1 Then
-                        g.DrawImage(img, rLandscapeButton(iButtonClicked), rLandscapeButton(iButtonClicked).X, 171, rLandscapeButton(iButtonClicked).Width, 19, GraphicsUnit.Pixel, iaTansparent)
+                        g.DrawImage(img, rLandscapeButton(iButtonClicked), rLandscapeButton(iButtonClicked).X, 171, rLandscapeButton(iButtonClicked).Width, 19, GraphicsUnit.Pixel, iaTransparent)
                     End If
                 End If
             Else
                 If mPortrait Then
                     ' Portrait
-                    rSrc = New Rectangle(0, 0, 478, 38)
-                    g.DrawImage(img, rSrc, 0, 76, 478, 38, GraphicsUnit.Pixel, iaTansparent)
+                    rDest = New Rectangle(0, 0, 478, 38)
+                    g.DrawImage(img, rDest, 0, 76, 478, 38, GraphicsUnit.Pixel, iaTransparent)
 
                     If iButtonClicked <> -1 Then
-                        g.DrawImage(img, rButtons(iButtonClicked), rButtons(iButtonClicked).X, 114, rButtons(iButtonClicked).Width, 38, GraphicsUnit.Pixel, iaTansparent)
+                        g.DrawImage(img, rButtons(iButtonClicked), rButtons(iButtonClicked).X, 114, rButtons(iButtonClicked).Width, 38, GraphicsUnit.Pixel, iaTransparent)
                     End If
                 Else
                     ' Landscape
-                    rSrc = New Rectangle(0, 0, 638, 38)
-                    g.DrawImage(img, rSrc, 0, 0, 638, 38, GraphicsUnit.Pixel, iaTansparent)
+                    rDest = New Rectangle(0, 0, 638, 38)
+                    g.DrawImage(img, rDest, 0, 0, 638, 38, GraphicsUnit.Pixel, iaTransparent)
 
                     If iButtonClicked <> -1 Then
-                        g.DrawImage(img, rLandscapeButton(iButtonClicked), rLandscapeButton(iButtonClicked).X, 38, rLandscapeButton(iButtonClicked).Width, 38, GraphicsUnit.Pixel, iaTansparent)
+                        g.DrawImage(img, rLandscapeButton(iButtonClicked), rLandscapeButton(iButtonClicked).X, 38, rLandscapeButton(iButtonClicked).Width, 38, GraphicsUnit.Pixel, iaTransparent)
                     End If
                 End If
             End If
-            iaTansparent.Dispose()
+            iaTransparent.Dispose()
         End If
 
         ' The finished image is copied in one draw, so the partly drawn bar is never shown.

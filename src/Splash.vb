@@ -127,13 +127,13 @@ Public Class Splash
         Dim sName As String
         Dim oDVD As DVD
         Dim oDVDRow As DataRow
-        Dim oCounter As Integer = 0
+        Dim iCounter As Integer = 0
 
         oDVDs = New DVDs()
 
         For Each oDVDRow In oXML.DVDTable.Rows
             iCurrentCount = iCurrentCount + 1
-            oCounter += 1
+            iCounter += 1
             prbLoading.Value = (iCurrentCount / iTotalCount) * 100
             mGSB.Value = Int((iCurrentCount / iTotalCount) * 100)
 
@@ -153,7 +153,7 @@ Public Class Splash
             End With
             oDVDs.Add(oDVD)
             ' The check comes after Add, so the demo keeps the first 10 rows.
-            If bDemo And oCounter >= 10 Then
+            If bDemo And iCounter >= 10 Then
                 Exit For
             End If
         Next
@@ -178,7 +178,7 @@ Public Class Splash
         Else ' On VGA-Device
 
             If Screen.PrimaryScreen.Bounds.Width = Screen.PrimaryScreen.Bounds.Height Then
-                SetSquareVGASCreen()
+                SetSquareVGAScreen()
             ElseIf Screen.PrimaryScreen.Bounds.Width > Screen.PrimaryScreen.Bounds.Height Then
                 SetLandscapeVGAScreen()
             Else
@@ -246,7 +246,7 @@ Public Class Splash
 
     End Sub
 
-    Private Sub SetSquareVGASCreen()
+    Private Sub SetSquareVGAScreen()
         picIconVGA.Bounds = New Rectangle(48, 32, 72, 72)
         picLogoVGA.Bounds = New Rectangle(160, 48, 264, 63)
         picIcon.Visible = False

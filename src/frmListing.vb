@@ -37,7 +37,7 @@ Public Class frmListing
     Private bLoaded As Boolean = False
     Private sLastScreenSet As String = ""
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmListing_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
 
         'Check the registry value of the ATI "DisableDeviceBitmap" key - if it is set to 0 then tell the user its been
@@ -602,8 +602,8 @@ Public Class frmListing
         Dim bAlreadyExists As Boolean = False
         Dim iCounter As Integer
         Dim iOwner As Integer = 0 'Stores Owner ID
-        Dim NewOwner As Person
-        Dim currentOwner As Person
+        Dim PreviousOwner As Person
+        Dim currentPerson As Person
 
         ' Compared against Person.Name in the form surname, comma, space, forenames; surname " A "
         ' and forenames "B" give "A, B". Only the trimmed text takes part in the duplicate check.
@@ -611,13 +611,13 @@ Public Class frmListing
 
         'Need to check if the person currently exists! Otherwise we loose the DVD
         For iCounter = 1 To cboPeople.Items.Count - 1
-            currentOwner = cboPeople.Items(iCounter)
-            If currentOwner.Name = sName Then bAlreadyExists = True
+            currentPerson = cboPeople.Items(iCounter)
+            If currentPerson.Name = sName Then bAlreadyExists = True
 
-            If currentOwner.Owner Then
+            If currentPerson.Owner Then
                 'This is the Owner
-                iOwner = currentOwner.ID
-                NewOwner = currentOwner
+                iOwner = currentPerson.ID
+                PreviousOwner = currentPerson
             End If
         Next
 
@@ -629,12 +629,12 @@ Public Class frmListing
             Else
 
                 ' Only one person can be the owner, so the previous owner is cleared in the file
-                ' and in memory before the new person is written. NewOwner holds the last person
-                ' flagged Owner that the loop above found.
+                ' and in memory before the new person is written. PreviousOwner holds the last
+                ' person flagged Owner that the loop above found.
                 If chkOwner.Checked And iOwner > 0 Then
                     'Need to change the previous owner 
-                    oXML.EditPerson(NewOwner.ID, NewOwner.Forenames, NewOwner.Surname, False, True)
-                    NewOwner.Owner = False
+                    oXML.EditPerson(PreviousOwner.ID, PreviousOwner.Forenames, PreviousOwner.Surname, False, True)
+                    PreviousOwner.Owner = False
                 End If
 
                 'write new record to file and Dataset
@@ -642,9 +642,9 @@ Public Class frmListing
                 ' The new ID is read back as NextPersonID - 1. This relies on AddPerson having
                 ' just advanced the counter by exactly one, so it must stay after the AddPerson
                 ' call.
-                currentOwner = New Person(oXML.NextPersonID - 1, txtForenames.Text, txtSurname.Text)
-                currentOwner.Owner = chkOwner.Checked
-                oPeople.Add(currentOwner)
+                currentPerson = New Person(oXML.NextPersonID - 1, txtForenames.Text, txtSurname.Text)
+                currentPerson.Owner = chkOwner.Checked
+                oPeople.Add(currentPerson)
                 RefreshPeople()
                 txtForenames.Text = ""
                 txtSurname.Text = ""
@@ -654,24 +654,24 @@ Public Class frmListing
             End If
         Else
 
-            currentOwner = cboPeople.SelectedItem
+            currentPerson = cboPeople.SelectedItem
             ' The previous owner is cleared only when the owner flag actually changes, so
             ' re-saving the current owner leaves it alone.
-            If currentOwner.Owner <> chkOwner.Checked Then
+            If currentPerson.Owner <> chkOwner.Checked Then
                 If chkOwner.Checked And iOwner > 0 Then
                     'Need to change the previous owner 
-                    oXML.EditPerson(NewOwner.ID, NewOwner.Forenames, NewOwner.Surname, False, True)
-                    NewOwner.Owner = False
+                    oXML.EditPerson(PreviousOwner.ID, PreviousOwner.Forenames, PreviousOwner.Surname, False, True)
+                    PreviousOwner.Owner = False
                 End If
             End If
 
             'Edit person
-            oXML.EditPerson(currentOwner.ID, txtForenames.Text, txtSurname.Text, chkOwner.Checked, True)
+            oXML.EditPerson(currentPerson.ID, txtForenames.Text, txtSurname.Text, chkOwner.Checked, True)
             ' The combo boxes are rebuilt from oPeople, so the in-memory person must be updated as
             ' well as the file before RefreshPeople.
-            oPeople.Person(currentOwner.ID).Forenames = txtForenames.Text
-            oPeople.Person(currentOwner.ID).Surname = txtSurname.Text
-            oPeople.Person(currentOwner.ID).Owner = chkOwner.Checked
+            oPeople.Person(currentPerson.ID).Forenames = txtForenames.Text
+            oPeople.Person(currentPerson.ID).Surname = txtSurname.Text
+            oPeople.Person(currentPerson.ID).Owner = chkOwner.Checked
             RefreshPeople()
             cboPeople.SelectedIndex = 0
 
@@ -1438,8 +1438,8 @@ Public Class frmListing
 
         mPortrait = True
 
-        ' lstDVDs and sbrSearch are only created in Form1_Load, and Resize can fire before that,
-        ' so every control is checked for Nothing.
+        ' lstDVDs and sbrSearch are only created in frmListing_Load, and Resize can fire before
+        ' that, so every control is checked for Nothing.
         If sbrSearch IsNot Nothing Then sbrSearch.Bounds = New Rectangle(1, 1, 238, 19)
 
         If lstDVDs IsNot Nothing Then lstDVDs.Bounds = New Rectangle(2, 44, 236, 201)
