@@ -322,7 +322,7 @@ Public Class frmAddDVD
     Private Sub txtDVDName_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDVDName.TextChanged
         ' The designer starts this button disabled, so a name is required before saving. In Edit
         ' mode, LoadDVD's text assignment enables it.
-        tbrAddDVD.Buttons.Item(0).Enabled = Not txtDVDName.Text = ""
+        tbrSave.Enabled = Not txtDVDName.Text = ""
     End Sub
 
     Private Sub txtDVDName_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDVDName.GotFocus

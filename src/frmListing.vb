@@ -89,15 +89,15 @@ Public Class frmListing
 
         tbrMenu.ImageList = imlToolbar
         ' These ImageIndex values are also the command codes that tbrMenu_ButtonClick switches on,
-        ' so the image order above and these numbers must change together. Buttons 0, 4 and 8 are
-        ' separators and get no image.
-        tbrMenu.Buttons(1).ImageIndex = 5 '1 - SAVE
-        tbrMenu.Buttons(2).ImageIndex = 6 '2 - DELETE
-        tbrMenu.Buttons(3).ImageIndex = 4 '3 - OPEN
-        tbrMenu.Buttons(5).ImageIndex = 0 '5 - NEW
-        tbrMenu.Buttons(6).ImageIndex = 1 '6 - EDIT
-        tbrMenu.Buttons(7).ImageIndex = 2 '7 - DELETE
-        tbrMenu.Buttons(9).ImageIndex = 3 '9 - EXIT
+        ' so the image order above and these numbers must change together. The separators get no
+        ' image.
+        tbbSave.ImageIndex = 5
+        tbbDelete.ImageIndex = 6
+        tbbOpenDatabase.ImageIndex = 4
+        tbbAddDVD.ImageIndex = 0
+        tbbEditDVD.ImageIndex = 1
+        tbbDeleteDVD.ImageIndex = 2
+        tbbExit.ImageIndex = 3
 
         modCommon.oSound = New Sound(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("DVDListing3.Default.wav"))
         modCommon.oXML = New cXML
@@ -271,27 +271,26 @@ Public Class frmListing
     End Function
 
     ''' <summary>
-    ''' Buttons 5, 6 and 7 are tbbAddDVD, tbbEditDVD and tbbDeleteDVD. With a database open, Edit
-    ''' and Delete are only switched on here; lstDVDs_SelectedIndexChanged switches them off when
-    ''' nothing is selected.
+    ''' With a database open, Edit and Delete are only switched on here;
+    ''' lstDVDs_SelectedIndexChanged switches them off when nothing is selected.
     ''' </summary>
     Private Sub CheckEnabledStatus()
         If oXML.Open Then
-            tbrMenu.Buttons(5).Enabled = True
+            tbbAddDVD.Enabled = True
 
             mnuDVDAdd.Enabled = True
 
             If lstDVDs.SelectedIndex <> -1 Then
                 'There is a current FileType selected, Enable the Edit and Delete buttons
-                tbrMenu.Buttons(6).Enabled = True
-                tbrMenu.Buttons(7).Enabled = True
+                tbbEditDVD.Enabled = True
+                tbbDeleteDVD.Enabled = True
                 mnuDVDEdit.Enabled = True
                 mnuDVDDelete.Enabled = True
             End If
         Else
-            tbrMenu.Buttons(5).Enabled = False
-            tbrMenu.Buttons(6).Enabled = False
-            tbrMenu.Buttons(7).Enabled = False
+            tbbAddDVD.Enabled = False
+            tbbEditDVD.Enabled = False
+            tbbDeleteDVD.Enabled = False
 
             mnuDVDAdd.Enabled = False
             mnuDVDEdit.Enabled = False
