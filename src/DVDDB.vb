@@ -12,7 +12,6 @@ Public Class DVDDB
     ''' Returns True once a file is chosen, whatever the registry calls return.
     ''' </summary>
     Public Function Create() As Boolean
-        Dim oReg As New Registry
         Dim iResult As Integer
         Dim SFD As New SaveFileDialog
         With SFD
@@ -22,10 +21,10 @@ Public Class DVDDB
                 'Create CF DB
                 oXML.CreateXML(.FileName)
                 ' The path is written only when CreateKey returns 0.
-                iResult = oReg.CreateKey("DVD Listing 2")
+                iResult = Registry.CreateKey("DVD Listing 2")
                 If iResult = 0 Then
                     'Save Filename
-                    iResult = oReg.CreateValueString("DVD Listing 2", "Database", oXML.Filename)
+                    iResult = Registry.CreateValueString("DVD Listing 2", "Database", oXML.Filename)
                 End If
                 'Return
                 Return True
@@ -37,7 +36,6 @@ Public Class DVDDB
 
     Public Function OpenNew() As Boolean
         'Opens new DB, sets to default
-        Dim oReg As New Registry
         Dim iResult As Integer
         Dim ofd As New OpenFileDialog
         With ofd
@@ -52,10 +50,10 @@ Public Class DVDDB
                 'Close old file
                 'Open New
                 oXML.LoadXML(.FileName)
-                iResult = oReg.CreateKey("DVD Listing 2")
+                iResult = Registry.CreateKey("DVD Listing 2")
                 If iResult = 0 Then
                     'Save Filename
-                    iResult = oReg.CreateValueString("DVD Listing 2", "Database", oXML.Filename)
+                    iResult = Registry.CreateValueString("DVD Listing 2", "Database", oXML.Filename)
                 End If
                 'Return
                 Return True

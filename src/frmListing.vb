@@ -42,7 +42,6 @@ Public Class frmListing
 
         'Check the registry value of the ATI "DisableDeviceBitmap" key - if it is set to 0 then tell the user its been
         'changed - this procedures against the odd crash on Pocket AC systems
-        Dim regATI As New Registry
         Dim iReturn As Short
         Dim iDisableDeviceBitmap As Integer
 
@@ -62,7 +61,6 @@ Public Class frmListing
                 Application.Exit()
             End If
         End If
-        regATI = Nothing
 
         'Check Screen Size - set the tool and status bars accordingly
         If CheckVGA() Then
@@ -182,7 +180,6 @@ Public Class frmListing
     ''' It then applies the settings and returns whether a database ended up open.
     ''' </summary>
     Private Function OpenDatabase() As Boolean
-        Dim regDVD As New Registry
         Dim iReturn As Short
         Dim sString As String = "Empty"
         Dim sDatabase As String = ""
@@ -1270,7 +1267,6 @@ Public Class frmListing
     ''' not the size, is saved.
     ''' </summary>
     Private Sub SettingsTextSize(ByVal sTextSize As String, Optional ByVal bSave As Boolean = True)
-        Dim regDVD As Registry
         Dim iReturn As Integer
         Dim iSize As Integer
 
@@ -1297,28 +1293,24 @@ Public Class frmListing
         If Not (lstDVDs Is Nothing) Then lstDVDs.ChangeFontSize(iSize)
 
         If bSave Then
-            regDVD = New Registry
             iReturn = Registry.CreateValueString("DVD Listing 2", "TextSize", sTextSize)
         End If
 
     End Sub
 
     Private Sub SettingsRemember(ByVal bYes As Boolean, ByVal bNo As Boolean, Optional ByVal bSave As Boolean = True)
-        Dim regDVD As Registry
         Dim iReturn As Integer
 
         mnuSettingsRememberYes.Checked = bYes
         mnuSettingsRememberNo.Checked = bNo
 
         If bSave Then
-            regDVD = New Registry
             iReturn = Registry.CreateValueString("DVD Listing 2", "OpenOnStartup", IIf(bYes, "Yes", "No"))
         End If
 
     End Sub
 
     Private Sub SettingsLastFilter(ByVal sLastFilter As String, Optional ByVal bSave As Boolean = True)
-        Dim regDVD As Registry
         Dim iReturn As Integer
 
         ' Any value other than "No" is a filter code, applied to the list and saved as text.
@@ -1338,14 +1330,12 @@ Public Class frmListing
         End If
 
         If bSave Then
-            regDVD = New Registry
             iReturn = Registry.CreateValueString("DVD Listing 2", "RememberLastFilter", sLastFilter)
         End If
 
     End Sub
 
     Private Sub SettingsRegion(ByVal sRegion As String, Optional ByVal bSave As Boolean = True)
-        Dim regDVD As Registry
         Dim iReturn As Integer
 
         mnuSettingsRegionNone.Checked = False
@@ -1383,7 +1373,6 @@ Public Class frmListing
         End Select
 
         If bSave Then
-            regDVD = New Registry
             iReturn = Registry.CreateValueString("DVD Listing 2", "DefaultRegion", sRegion)
         End If
 
