@@ -309,8 +309,8 @@ Public Class AdvancedList
         Dim c As Integer
         Dim DVD As DVD
         Dim g As Graphics = Graphics.FromImage(OffScreen)
-        Dim intOwner As Object
-        Dim intOnline As Object
+        Dim intOwner As Integer
+        Dim intOnline As Integer
         Dim borders As ImageAttributes
         Dim iSelected As Integer
         Dim iOwner As Integer
@@ -456,12 +456,12 @@ Public Class AdvancedList
                 End If
 
                 If c = SelectedIndex Then
-                    g.DrawString(DirectCast(Items(c), DVD).Name, FontBold, New SolidBrush(ForeColor), _
+                    g.DrawString(DVD.Name, FontBold, New SolidBrush(ForeColor), _
                         iStart, iTop)
                     iTop += ItemHeight
 
-                    iItemOwner = DirectCast(Items(c), DVD).Owner
-                    iItemBorrower = DirectCast(Items(c), DVD).Borrower
+                    iItemOwner = DVD.Owner
+                    iItemBorrower = DVD.Borrower
 
 
                     If iItemOwner > 0 Then
@@ -485,7 +485,7 @@ Public Class AdvancedList
                     End If
                     iTop += ItemHeight
                 Else
-                    g.DrawString(DirectCast(Items(c), DVD).Name, _
+                    g.DrawString(DVD.Name, _
                                  FontNormal, New SolidBrush(ForeColor), iStart, iTop + 1)
 
                     iTop += ItemHeight

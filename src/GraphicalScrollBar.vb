@@ -52,19 +52,10 @@ Public Class GraphicalScrollBar
     Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
         ' OffScreen stays Nothing until OnResize has run.
         Dim memoryGraph As Graphics = Graphics.FromImage(OffScreen)
-        Dim colorBorder, colorGradient As Color
-        colorBorder = Color.FromArgb(78, 203, 97)
-        colorGradient = Color.FromArgb(0, 128, 0)
-
-        Dim progressGraph As Graphics = Graphics.FromImage(mProgress1)
-        Dim textFont As Font
         'Background
         Dim brushBack As New SolidBrush(BackColor)
         memoryGraph.FillRectangle(brushBack, ClientRectangle)
         brushBack.Dispose()
-
-        'Value Text
-        textFont = New Font(Font.Name, 10, FontStyle.Regular)
 
         If Not img Is Nothing Then
             'Use the Image to draw something
@@ -90,8 +81,6 @@ Public Class GraphicalScrollBar
 
         'Clean GDI+
         memoryGraph.Dispose()
-        progressGraph.Dispose()
-        textFont.Dispose()
     End Sub 'OnPaint
 
     'OnPaintBackground

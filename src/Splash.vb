@@ -123,8 +123,6 @@ Public Class Splash
 
     Private Sub LoadDVDs()
 
-        Dim iID As Integer
-        Dim sName As String
         Dim oDVD As DVD
         Dim oDVDRow As DataRow
         Dim iCounter As Integer = 0
@@ -138,11 +136,9 @@ Public Class Splash
             mGSB.Value = Int((iCurrentCount / iTotalCount) * 100)
 
             oDVD = New DVD()
-            iID = oDVDRow.Item("ID")
-            sName = oDVDRow.Item("Name")
             With oDVD
-                .ID = iID
-                .Name = sName
+                .ID = oDVDRow.Item("ID")
+                .Name = oDVDRow.Item("Name")
                 .Owner = oDVDRow.Item("Owner")
                 .Borrower = oDVDRow.Item("Borrower")
                 .Category = oDVDRow.Item("Category")

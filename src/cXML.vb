@@ -142,11 +142,7 @@ Public Class cXML
         'call Add Category
         Call AddCategory(sCategory, bSave)
         '...and add to local Category list too
-        Dim oCG As Category
-        oCG = New Category(iID, sCategory)
-        oCategories.Add(oCG)
-
-        oCG = Nothing
+        oCategories.Add(New Category(iID, sCategory))
 
     End Sub
 
@@ -157,7 +153,7 @@ Public Class cXML
 
         Dim dt As DataTable, dr As DataRow, sTable As String
         For Each dt In ds.Tables
-            sTable = dt.TableName.ToString
+            sTable = dt.TableName
 
             ' Names must match the schema exactly. Any other table is ignored, and a table the
             ' schema lacks leaves its field Nothing.
@@ -170,7 +166,7 @@ Public Class cXML
                         iNextCategoryID = 1
                     Else
                         ' Only the first Values row is read.
-                        dr = ((tblValues.Rows(0)))
+                        dr = tblValues.Rows(0)
                         iNextDVDID = dr("NextDVD")
                         iNextPersonID = dr("NextPerson")
                         iNextCategoryID = dr("NextCategory")

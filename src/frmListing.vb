@@ -678,9 +678,9 @@ Public Class frmListing
 
     Private Sub txtForenames_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtForenames.TextChanged
         ' Save needs both names; Delete follows whether an existing person is selected.
-        cmdSave.Enabled = (Not ((txtForenames.Text = "")) And Not ((txtSurname.Text = "")))
+        cmdSave.Enabled = txtForenames.Text <> "" And txtSurname.Text <> ""
         cmdDeletePerson.Enabled = bPersonSelected
-        tbbSave.Enabled = (Not ((txtForenames.Text = "")) And Not ((txtSurname.Text = "")))
+        tbbSave.Enabled = txtForenames.Text <> "" And txtSurname.Text <> ""
         tbbDelete.Enabled = bPersonSelected
     End Sub
 
@@ -704,9 +704,9 @@ Public Class frmListing
     End Sub
 
     Private Sub txtSurname_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSurname.TextChanged
-        cmdSave.Enabled = (Not ((txtForenames.Text = "")) And Not ((txtSurname.Text = "")))
+        cmdSave.Enabled = txtForenames.Text <> "" And txtSurname.Text <> ""
         cmdDeletePerson.Enabled = bPersonSelected
-        tbbSave.Enabled = (Not ((txtForenames.Text = "")) And Not ((txtSurname.Text = "")))
+        tbbSave.Enabled = txtForenames.Text <> "" And txtSurname.Text <> ""
         tbbDelete.Enabled = bPersonSelected
     End Sub
 
@@ -879,8 +879,8 @@ Public Class frmListing
 
     Private Sub txtCategoryDescription_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtCategoryDescription.TextChanged
         ' Save needs a non-empty description.
-        cmdSaveCategory.Enabled = (Not ((txtCategoryDescription.Text = "")))
-        tbbSave.Enabled = (Not ((txtCategoryDescription.Text = "")))
+        cmdSaveCategory.Enabled = txtCategoryDescription.Text <> ""
+        tbbSave.Enabled = txtCategoryDescription.Text <> ""
     End Sub
 
     Private Sub cmdSaveCategory_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSaveCategory.Click
