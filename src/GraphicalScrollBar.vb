@@ -10,8 +10,6 @@ Public Class GraphicalScrollBar
 
     'Class members
     Private mOffScreenBitmap As Bitmap 'vizualisation
-    Private mProgress1 As Bitmap 'bitmap with part of progress
-    Private mProgress2 As Bitmap 'bitmap with part of progress
     Private mValue As Integer
 
     'Getters and setters
@@ -91,17 +89,13 @@ Public Class GraphicalScrollBar
     'OnResize
     Protected Overrides Sub OnResize(ByVal e As EventArgs)
         'Set the zone that is going to be used to draw the progress
-        If Not mOffScreenBitmap Is Nothing Then mOffScreenBitmap.Dispose() : mProgress1.Dispose() : mProgress2.Dispose()
+        If Not mOffScreenBitmap Is Nothing Then mOffScreenBitmap.Dispose()
         If Not CheckVGA() Then
-            ' The sizes are fixed to the drawn strips rather than the control size, and they are
+            ' The size is fixed to the drawn strip rather than the control size, and the bitmap is
             ' rebuilt on every resize.
             mOffScreenBitmap = New Bitmap(153, 23)
-            mProgress1 = New Bitmap(150, 20)
-            mProgress2 = New Bitmap(150, 20)
         Else
             mOffScreenBitmap = New Bitmap(304, 37)
-            mProgress1 = New Bitmap(300, 33)
-            mProgress2 = New Bitmap(300, 33)
         End If
     End Sub 'OnResize
 End Class
